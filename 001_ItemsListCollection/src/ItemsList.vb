@@ -35,6 +35,11 @@ Public Class ItemsList
         Public Last As Date                 '前回日付（显示上は更新日付(アラーム)）
         Public SetDay As Integer            '設定日番号
 
+        Public Function Clone() As SetData
+            '機能：レコードの複製を返す
+            Return Me
+        End Function
+
 #Region " Enum定義 "
 
         Enum RenewNo                'RenewNo定数定義

@@ -139,8 +139,8 @@ Public Class FormMain
         Select Case WorkItem.Renew
 
 
-            Case ItemsListCollection.ItemsList.SetData.RenewNo.None
-                ' 未設定
+            Case ItemsListCollection.ItemsList.SetData.RenewNo.On
+                ' 繰り返し
 
                 WorkLVI.SubItems.Add( _
                     WorkItem.Interval.ToString & _

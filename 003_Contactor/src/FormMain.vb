@@ -50,7 +50,8 @@ Public Class FormMain
 
         ' Postpone changes nothing, so the item is due again at the next startup.
         If sender Is btnOk Then
-            With myItem.Item(ShowItemList.Item(Index))
+            Dim MySD As ItemsListCollection.ItemsList.SetData = myItem.Item(ShowItemList.Item(Index))
+            With MySD
                 If .Renew = ItemsListCollection.ItemsList.SetData.RenewNo.On Then
                     .Last = Today
                     .ActionDate = Me.NextDate
