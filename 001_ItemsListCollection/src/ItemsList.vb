@@ -323,9 +323,9 @@ Public Class ItemsList
 
                 'データを捲くってフォルダ内の全データを構造体にくみ上げる
                 tr = My.Computer.FileSystem.OpenTextFileReader(fname, Encoding.Default)
-                ' The file name is "no" plus a 10-digit ID. Mid is 1-based, so skipping the "\"
-                ' and the two letters means +3. Example: "...\no0000000042.dat" gives 42.
-                pDefs.SaveID = Val(Mid(fname, InStrRev(fname, "\") + 3, 10))
+                ' The file name is "no" plus a 10-digit ID. Mid is 1-based, so skipping the last
+                ' separator and the two letters means +3. Example: "...\no0000000042.dat" gives 42.
+                pDefs.SaveID = Val(Mid(fname, InStrRev(fname, Path.DirectorySeparatorChar) + 3, 10))
 
                 Dim Count As Byte = 0
                 While tr.Peek <> -1     '－１となった時点で終了
