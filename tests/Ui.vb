@@ -2,7 +2,7 @@ Imports System.IO
 Imports ItemsListCollection
 
 ' The tests' shared steps: a clean Data folder, records saved as the programs save them,
-' controls found by name, and answers for the modal windows that a job opens.
+' and answers for the modal windows that a job opens.
 Friend Module Ui
 
     ' ItemsList keeps Data beside the running code, which is the test's own folder here.
@@ -33,11 +33,8 @@ Friend Module Ui
         items.Message(item.SaveID) = message
     End Sub
 
-    Friend Function Ctl(Of T As Control)(ByVal form As Form, ByVal name As String) As T
-        Return CType(form.Controls.Find(name, True)(0), T)
-    End Function
-
-    ' Hands each modal window that opens to the next handler, from a timer on the test's thread.
+    ' Hands each modal window that opens to the next handler, posted from a timer on the test's thread
+    ' so that a handler may open a window of its own.
     ' One that opens after the handlers are used up is closed, so that no test hangs.
     Friend Function Answer(ByVal ParamArray handlers As Action(Of Form)()) As IDisposable
         Dim queue As New Queue(Of Action(Of Form))(handlers)
@@ -47,7 +44,7 @@ Friend Module Ui
                                For Each f As Form In Application.OpenForms
                                    If f.Modal AndAlso Not seen.Contains(f) Then
                                        seen.Add(f)
-                                       If queue.Count > 0 Then queue.Dequeue()(f) Else f.Close()
+                                       If queue.Count > 0 Then f.BeginInvoke(queue.Dequeue(), f) Else f.Close()
                                        Exit For
                                    End If
                                Next
