@@ -35,7 +35,7 @@ Public Class FormMain
         If chkEnd2Edit.Checked Then
             Try
                 Dim DirPath As String = My.Application.Info.DirectoryPath
-                System.Diagnostics.Process.Start(DirPath & "\contact_note.exe")
+                System.Diagnostics.Process.Start(IO.Path.Combine(DirPath, "contact_note.exe"))
             Catch ex As Exception
                 MsgBox("エラー：実行に失敗しました。" & vbCrLf & vbCrLf & ex.Message, vbExclamation)
             End Try
@@ -86,7 +86,7 @@ Public Class FormMain
                 If sender Is rdoRenewSchedule Then
                     Me.NextDate = myItem.GetNextDate(.ActionDate, .Interval, .Unit, .SetDay)
                 Else
-                    Me.NextDate = myItem.GetNextDate(Today, .Interval, .Unit, 0)
+                    Me.NextDate = myItem.GetNextDate(Today, .Interval, .Unit, Today.Day)
                 End If
             End With
             ToolStripStatusLabel2.Text = "次回予定日：" & String.Format("{0:d}", Me.NextDate)
