@@ -19,7 +19,7 @@ Friend Module Ui
     ' Saves a record through a new ItemsList, as the editor does.
     Friend Sub Save(ByVal title As String, ByVal actionDate As Date, Optional ByVal renew As ItemsList.SetData.RenewNo = ItemsList.SetData.RenewNo.On, _
                     Optional ByVal interval As Integer = 1, Optional ByVal unit As ItemsList.SetData.UnitNo = ItemsList.SetData.UnitNo.Daily, _
-                    Optional ByVal last As Date = Nothing, Optional ByVal message As String = "")
+                    Optional ByVal last As Date = Nothing, Optional ByVal message As String = "", Optional ByVal setDay As Integer = 0)
         Dim items As New ItemsList(False)
         Dim item As ItemsList.SetData = items.Make()
         item.Title = title
@@ -28,7 +28,7 @@ Friend Module Ui
         item.Interval = interval
         item.Unit = unit
         item.Last = last
-        item.SetDay = actionDate.Day
+        item.SetDay = If(setDay = 0, actionDate.Day, setDay)
         items.Item(item.SaveID) = item
         items.Message(item.SaveID) = message
     End Sub
