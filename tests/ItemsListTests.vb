@@ -97,6 +97,22 @@ Public Class ItemsListTests
     End Sub
 
     <Fact>
+    Public Sub DeleteOfARecordWhoseMessageWasNeverSetShowsNoError()
+        Dim items As New ItemsList(False)
+        Dim item As SetData = items.Make()
+        items.Item(item.SaveID) = item
+        Dim shown As Integer = 0
+        Using Answer(Sub(f)
+                         shown += 1
+                         Ok(f)
+                     End Sub)
+            items.Delete(item.SaveID)
+        End Using
+        Assert.Equal(0, shown)
+        Assert.False(File.Exists(DataFile(item.SaveID, ".dat")))
+    End Sub
+
+    <Fact>
     Public Sub GetNextDateAddsTheIntervalByUnit()
         Dim items As New ItemsList(False)
         Assert.Equal(#1/13/2026#, items.GetNextDate(#1/10/2026#, 3, SetData.UnitNo.Daily, 10))

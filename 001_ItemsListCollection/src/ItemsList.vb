@@ -228,7 +228,7 @@ Public Class ItemsList
             'テキストファイルの消去
             My.Computer.FileSystem.DeleteFile(dname & ".dat")
             'リッチテキストファイルの消去
-            My.Computer.FileSystem.DeleteFile(dname & ".rtf")
+            If My.Computer.FileSystem.FileExists(dname & ".rtf") Then My.Computer.FileSystem.DeleteFile(dname & ".rtf")
         Catch ex As Exception
             MsgBox("エラー：設定アイテムファイルの削除に失敗しました。" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Exclamation)
         End Try
@@ -288,6 +288,7 @@ Public Class ItemsList
             tw.Close()
             Return False     '成功
         Catch ex As Exception
+            If tw IsNot Nothing Then tw.Close()
             MsgBox("エラー：保存に失敗しました。" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Exclamation)
             Return True     'Error
         End Try
@@ -332,7 +333,7 @@ Public Class ItemsList
 
                     ' Header and blank lines give no key match and are skipped. A key missing from
                     ' the file keeps its value from Make().
-                    Dim str() As String = Split(tr.ReadLine, ffPause)
+                    Dim str() As String = Split(tr.ReadLine, ffPause, 2)
                     '各項目の行の始まりがffTitle以下の文字列であればpDefsに読み込む
                     '各行始まりの文字列の後ろにffPauseで区切ってある値がある
                     '　ffPauseで分割するとstr(0)に各行始まり文字列, str(1)に値がある
@@ -342,8 +343,8 @@ Public Class ItemsList
                         Case ffRenew
                             pDefs.Renew = Val(str(1))
                         Case ffActionDate
-                            ' The value keeps everything after the first " = ". A title containing
-                            ' " = " is cut at that point.
+                            ' The value keeps everything after the first " = ", so a title may hold
+                            ' " = " too.
                             pDefs.ActionDate = "#" & str(1) & "#"
                         Case ffInterval
                             pDefs.Interval = Val(str(1))
@@ -363,6 +364,7 @@ Public Class ItemsList
             Next
             LoadAll = False      '成功
         Catch ex As Exception
+            If tr IsNot Nothing Then tr.Close()
             MsgBox("エラー：読み込みに失敗しました。" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Exclamation)
             LoadAll = True     'Error
         End Try
