@@ -93,7 +93,7 @@ Public Class FormEditor
 
 	Private Sub btnClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click
 		If MsgBox("メッセージ（書式設定を含む）を消去します。", _
-			MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, _
+			MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, _
 			"メッセージ") = MsgBoxResult.Ok Then
 			rctMessage.Clear()
 		End If

@@ -102,7 +102,7 @@ Public Class FormMain
         ByVal e As System.EventArgs _
         ) Handles btnDelete.Click
 
-        If MsgBox("削除します。" & vbCrLf & "削除すると、元に戻せません。", MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical Or MsgBoxStyle.Question) = MsgBoxResult.Ok Then
+        If MsgBox("削除します。" & vbCrLf & "削除すると、元に戻せません。", MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical) = MsgBoxResult.Ok Then
 
             For Each TempLVI As ListViewItem In lstViewPreview.SelectedItems
 
