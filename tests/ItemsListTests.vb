@@ -29,13 +29,7 @@ Public Class ItemsListTests
     Public Sub DebugModeMovesThreeFoldersUpAndShowsIt()
         Dim start As String = Path.GetDirectoryName(GetType(ItemsList).Assembly.Location)
         My.Computer.FileSystem.CurrentDirectory = start
-        Dim shown As Integer = 0
-        Using Answer(Sub(f)
-                         shown += 1
-                         Ok(f)
-                     End Sub)
-            Dim items As New ItemsList(DebugMode:=True)
-        End Using
+        Dim shown As Integer = MessagesShown(Function() New ItemsList(DebugMode:=True))
         Assert.Equal(Path.GetFullPath(Path.Combine(start, "..", "..", "..")), Path.GetFullPath(My.Computer.FileSystem.CurrentDirectory))
         Assert.Equal(1, shown)
     End Sub
@@ -74,14 +68,7 @@ Public Class ItemsListTests
         Dim items As New ItemsList(False)
         Assert.Equal("{\rtf1 hello}", items.Message(0))
         File.Delete(DataFile(0, ".rtf"))
-        Dim shown As Integer = 0
-        Using Answer(Sub(f)
-                         shown += 1
-                         Ok(f)
-                     End Sub)
-            Assert.Equal("", items.Message(0))
-        End Using
-        Assert.Equal(1, shown)
+        Assert.Equal(1, MessagesShown(Sub() Assert.Equal("", items.Message(0))))
     End Sub
 
     <Fact>
@@ -94,22 +81,11 @@ Public Class ItemsListTests
         Assert.False(File.Exists(DataFile(1, ".dat")))
         Assert.False(File.Exists(DataFile(1, ".rtf")))
         Assert.True(File.Exists(DataFile(0, ".dat")))
-    End Sub
-
-    <Fact>
-    Public Sub DeleteOfARecordWhoseMessageWasNeverSetShowsNoError()
-        Dim items As New ItemsList(False)
-        Dim item As SetData = items.Make()
-        items.Item(item.SaveID) = item
-        Dim shown As Integer = 0
-        Using Answer(Sub(f)
-                         shown += 1
-                         Ok(f)
-                     End Sub)
-            items.Delete(item.SaveID)
-        End Using
-        Assert.Equal(0, shown)
-        Assert.False(File.Exists(DataFile(item.SaveID, ".dat")))
+        ' A record whose message was never set has no note, and goes without an error.
+        Dim bare As SetData = items.Make()
+        items.Item(bare.SaveID) = bare
+        Assert.Equal(0, MessagesShown(Sub() items.Delete(bare.SaveID)))
+        Assert.False(File.Exists(DataFile(bare.SaveID, ".dat")))
     End Sub
 
     <Fact>

@@ -53,6 +53,18 @@ Friend Module Ui
         Return t
     End Function
 
+    ' Runs a step and counts the message boxes that it shows, answering each with OK.
+    Friend Function MessagesShown(ByVal [step] As Action) As Integer
+        Dim shown As Integer = 0
+        Using Answer(Sub(f)
+                         shown += 1
+                         Ok(f)
+                     End Sub)
+            [step]()
+        End Using
+        Return shown
+    End Function
+
     ' Answers a MsgBox with OK or Cancel.
     Friend ReadOnly Ok As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.OK
     Friend ReadOnly Cancel As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Cancel
