@@ -10,7 +10,7 @@ Public Class ItemsList
     ''' <summary>
     ''' The key and value are split on this whole string, spaces included.
     ''' </summary>
-    Private Const ffPause As String = " = "             'データファイル設定文字列
+    Private Const ffSeparator As String = " = "             'データファイル設定文字列
     Private Const ffTitle As String = "Title"
     Private Const ffRenew As String = "Renew"
     Private Const ffActionDate As String = "ActionDate"
@@ -153,8 +153,7 @@ Public Class ItemsList
         Make.ActionDate = Today
         Make.Interval = 1
         Make.Unit = SetData.UnitNo.Daily
-        ' The earliest Date value.
-        Make.Last = "#0001/01/01#"
+        Make.Last = Date.MinValue
     End Function
 
     Public ReadOnly Property GetItemsList() As List(Of SetData)
@@ -224,11 +223,11 @@ Public Class ItemsList
         ItemList.RemoveAt(Index)
         'ファイルの削除
         Try
-            Dim dname As String = My.Computer.FileSystem.CurrentDirectory & DirectoryName & "\no" & Format(SaveID, "0000000000")
+            Dim fname As String = My.Computer.FileSystem.CurrentDirectory & DirectoryName & "\no" & Format(SaveID, "0000000000")
             'テキストファイルの消去
-            My.Computer.FileSystem.DeleteFile(dname & ".dat")
+            My.Computer.FileSystem.DeleteFile(fname & ".dat")
             'リッチテキストファイルの消去
-            If My.Computer.FileSystem.FileExists(dname & ".rtf") Then My.Computer.FileSystem.DeleteFile(dname & ".rtf")
+            If My.Computer.FileSystem.FileExists(fname & ".rtf") Then My.Computer.FileSystem.DeleteFile(fname & ".rtf")
         Catch ex As Exception
             MsgBox("エラー：設定アイテムファイルの削除に失敗しました。" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Exclamation)
         End Try
@@ -273,17 +272,17 @@ Public Class ItemsList
             With tw
                 .WriteLine("[Contact Setting Data File]")
                 .WriteLine("")
-                .WriteLine(ffTitle & ffPause & ItemList.Item(IndexNo).Title)
-                .WriteLine(ffRenew & ffPause & CInt(ItemList.Item(IndexNo).Renew))
+                .WriteLine(ffTitle & ffSeparator & ItemList.Item(IndexNo).Title)
+                .WriteLine(ffRenew & ffSeparator & CInt(ItemList.Item(IndexNo).Renew))
                 ' Dates are written as a short date in the current culture. LoadAll reads them
                 ' back by string-to-Date conversion, so reading and writing must use the same date
                 ' format.
-                .WriteLine(ffActionDate & ffPause & String.Format("{0:d}", ItemList.Item(IndexNo).ActionDate))
-                .WriteLine(ffInterval & ffPause & ItemList.Item(IndexNo).Interval)
-                .WriteLine(ffUnit & ffPause & CInt(ItemList.Item(IndexNo).Unit))
-                .WriteLine(ffLast & ffPause & String.Format("{0:d}", ItemList.Item(IndexNo).Last))
+                .WriteLine(ffActionDate & ffSeparator & String.Format("{0:d}", ItemList.Item(IndexNo).ActionDate))
+                .WriteLine(ffInterval & ffSeparator & ItemList.Item(IndexNo).Interval)
+                .WriteLine(ffUnit & ffSeparator & CInt(ItemList.Item(IndexNo).Unit))
+                .WriteLine(ffLast & ffSeparator & String.Format("{0:d}", ItemList.Item(IndexNo).Last))
                 ' SetDay is an Integer, so "d" writes plain decimal digits.
-                .WriteLine(ffSetDay & ffPause & String.Format("{0:d}", ItemList.Item(IndexNo).SetDay))
+                .WriteLine(ffSetDay & ffSeparator & String.Format("{0:d}", ItemList.Item(IndexNo).SetDay))
             End With
             tw.Close()
             Return False     '成功
@@ -328,15 +327,14 @@ Public Class ItemsList
                 ' separator and the two letters means +3. Example: "...\no0000000042.dat" gives 42.
                 pDefs.SaveID = Val(Mid(fname, InStrRev(fname, Path.DirectorySeparatorChar) + 3, 10))
 
-                Dim Count As Byte = 0
                 While tr.Peek <> -1     '－１となった時点で終了
 
                     ' Header and blank lines give no key match and are skipped. A key missing from
                     ' the file keeps its value from Make().
-                    Dim str() As String = Split(tr.ReadLine, ffPause, 2)
+                    Dim str() As String = Split(tr.ReadLine, ffSeparator, 2)
                     '各項目の行の始まりがffTitle以下の文字列であればpDefsに読み込む
-                    '各行始まりの文字列の後ろにffPauseで区切ってある値がある
-                    '　ffPauseで分割するとstr(0)に各行始まり文字列, str(1)に値がある
+                    '各行始まりの文字列の後ろにffSeparatorで区切ってある値がある
+                    '　ffSeparatorで分割するとstr(0)に各行始まり文字列, str(1)に値がある
                     Select Case str(0)
                         Case ffTitle                    'もし行始まりがffTitleであればstr(1)を設定データのタイトルetc...
                             pDefs.Title = str(1)
@@ -355,7 +353,6 @@ Public Class ItemsList
                         Case ffSetDay
                             pDefs.SetDay = Val(str(1))
                     End Select
-                    Count += 1
                 End While
                 tr.Close()
 
@@ -440,7 +437,7 @@ Public Class ItemsList
         ' A cached -1 is never trusted, so an ID that was missing is searched again after it has
         ' been added.
         If CacheSaveID <> SaveID OrElse CacheIndex = -1 Then        'キャッシュしているデータがそのものでなかったとき
-            Dim fd As Object = -1
+            Dim fd As Integer = -1
             Dim i As Integer
             For i = 0 To ItemList.Count - 1       '該当するデータがあれば保持
                 If ItemList(i).SaveID = SaveID Then
