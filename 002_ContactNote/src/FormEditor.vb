@@ -7,7 +7,7 @@ Public Class FormEditor
 	''' </summary>
 	Private _Item As SetData
 
-	Private Sub FormSetting_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+	Private Sub FormEditor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 		With Me
 			.txtTitle.Text = _Item.Title
 			' Raises cmbRenew_SelectedIndexChanged, which lays out the message box again; Renew

@@ -20,7 +20,7 @@ Public Class FormMain
 
         For Each TempItem As ItemsListCollection.ItemsList.SetData In myItem.GetItemsList
 
-            Call InsetItem(TempItem)
+            Call InsertItem(TempItem)
 
         Next
 
@@ -89,7 +89,7 @@ Public Class FormMain
             myItem.Item(tempWorkID) = SubWin.Item
             myItem.Message(tempWorkID) = SubWin.rctMessage.Rtf
 
-            Call InsetItem(myItem.Item(tempWorkID))
+            Call InsertItem(myItem.Item(tempWorkID))
 
         End If
 
@@ -120,7 +120,7 @@ Public Class FormMain
     ''' Inserts the row so the list stays sorted by ascending planned date. A new row goes after
     ''' rows with the same date. Example: dates 1, 3, 3, 5 and a new 3 goes in at index 3.
     ''' </summary>
-    Private Sub InsetItem(ByVal WorkItem As ItemsListCollection.ItemsList.SetData)
+    Private Sub InsertItem(ByVal WorkItem As ItemsListCollection.ItemsList.SetData)
 
         ' With the Japanese calendar, "gg" gives the era name and "yy" the era year.
         Dim WorkJp = New System.Globalization.CultureInfo("ja-JP", True)
@@ -144,7 +144,7 @@ Public Class FormMain
 
                 WorkLVI.SubItems.Add( _
                     WorkItem.Interval.ToString & _
-                    Choose(CInt(1 + WorkItem.Unit), _
+                    Choose(1 + WorkItem.Unit, _
                            "日", _
                            "週間", _
                            "ヶ月", _
@@ -152,9 +152,9 @@ Public Class FormMain
                            ) _
                     )
 
-                ' A Last of #1/1/0001# is shown as no previous contact.
+                ' A Last of Date.MinValue is shown as no previous contact.
                 WorkLVI.SubItems.Add( _
-                    IIf(WorkItem.Last = #1/1/0001#, _
+                    IIf(WorkItem.Last = Date.MinValue, _
                         "なし", _
                         String.Format("{0:d}", WorkItem.Last) _
                         ) _
