@@ -34,8 +34,7 @@ Public Class FormMain
 
         If chkEnd2Edit.Checked Then
             Try
-                Dim DirPath As String = My.Application.Info.DirectoryPath
-                System.Diagnostics.Process.Start(IO.Path.Combine(DirPath, "contact_note.exe"))
+                System.Diagnostics.Process.Start(IO.Path.Combine(My.Application.Info.DirectoryPath, "contact_note.exe"))
             Catch ex As Exception
                 MsgBox("エラー：実行に失敗しました。" & vbCrLf & vbCrLf & ex.Message, vbExclamation)
             End Try
@@ -58,10 +57,9 @@ Public Class FormMain
                     If rdoRenewToday.Checked Then
                         .SetDay = Today.Day
                     End If
-                    ' Units 0 and 1 are days and weeks (see the Choose below), so SetDay follows
-                    ' the new date. For months and years SetDay keeps the intended day when a
-                    ' short month moved the date earlier.
-                    If .Unit < 2 Then   ' 日数
+                    ' For days and weeks SetDay follows the new date. For months and years SetDay
+                    ' keeps the intended day when a short month moved the date earlier.
+                    If .Unit < ItemsListCollection.ItemsList.SetData.UnitNo.Monthly Then   ' 日数
                         .SetDay = .ActionDate.Day
                     End If
                     myItem.Item(.SaveID) = .Clone()
