@@ -10,7 +10,7 @@ Public Class ItemsList
     ''' <summary>
     ''' The key and value are split on this whole string, spaces included.
     ''' </summary>
-    Private Const ffSeparator As String = " = "             'データファイル設定文字列
+    Private Const ffSeparator As String = " = "         'データファイル設定文字列
     Private Const ffTitle As String = "Title"
     Private Const ffRenew As String = "Renew"
     Private Const ffActionDate As String = "ActionDate"
